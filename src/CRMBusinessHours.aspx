@@ -3,6 +3,18 @@
 <asp:Content ID="Content1" ContentPlaceHolderID="head" runat="Server">
 </asp:Content>
 <asp:Content ID="Content2" ContentPlaceHolderID="ContentPlaceHolder1" runat="Server">
+    <script type="text/javascript">
+        // A row's edit image puts its key into hdnSlno and presses the hidden edit button.
+        $(document).on('click', '.editbtn', function () {
+            $('[id$=_hdnSlno]').val($(this).attr('data-slno'));
+            $('[id$=_btnEditDisp]').click();
+        });
+        // The back image goes back to the previous page.
+        $(document).on('click', '[id$=_imbtnback]', function () {
+            history.back();
+            return false;
+        });
+    </script>
     <asp:UpdateProgress ID="divLoadMessage" runat="server">
         <ProgressTemplate>
             <div class="divNormalMessage">
@@ -74,6 +86,7 @@
                                             <div id="divSelDays" runat="server" style="width: 100%; margin-left: 13%;">
                                                 <asp:Repeater ID="rptDays" Visible="true" runat="server">
                                                     <HeaderTemplate>
+                                                        <table>
                                                     </HeaderTemplate>
                                                     <ItemTemplate>
                                                         <tr>

@@ -184,7 +184,7 @@ Public Class CRM_CRMBusinessHours
             ' Stops before the DTO is built and keeps the add dialog open.
             If txtName.Value = "" Then
                 _genFun.RunScript(Me, "ShowError('Warning','Please enter Name');", False)
-                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddIssueDiv').show();", True)
+                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').show();", True)
                 txtName.Focus()
                 Exit Sub
             End If
@@ -254,7 +254,7 @@ Public Class CRM_CRMBusinessHours
                 _genFun.RunScript(Me, "ShowError('Info','Data Saved Successfully');", False)
                 ' Resets the form and rebuilds the list so the saved calendar shows at once.
                 ClearAll()
-                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddIssueDiv').hide();", True)
+                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').hide();", True)
                 FillRepeater()
             Else
                 _genFun.RunScript(Me, "ShowError('Error','Error on Saving');", True)

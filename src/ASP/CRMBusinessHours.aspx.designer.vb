@@ -6,6 +6,7 @@ Namespace ASP
 
     Public Class crm_crmbusinesshours_aspx
         Inherits Global.CRM_CRMBusinessHours
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
 
