@@ -25,7 +25,8 @@ Namespace Cylaza.Mediware.CAS.Core
         ''' Registers the script with the page's ScriptManager, so it runs after a full load and
         ''' after an UpdatePanel postback. Each script gets its own key and ends with ';' so that
         ''' scripts joined together stand alone. The ids written as '#ContentPlaceHolder1_' are
-        ''' pointed at the placeholder's client id as it renders.
+        ''' pointed at the placeholder's client id as it renders. Every caller hands over bare
+        ''' script, so it always gets its script tags, whatever addScriptTags says.
         ''' </summary>
         Public Sub RunScript(ByVal page As Page, ByVal script As String, ByVal addScriptTags As Boolean)
             Dim placeHolder As Control = page.Master.FindControl("ContentPlaceHolder1")
