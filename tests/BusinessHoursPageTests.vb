@@ -9,7 +9,6 @@ Imports System.Text.RegularExpressions
 ''' </summary>
 Public Class BusinessHoursPageTests
     Private ReadOnly site As New Site
-    Private ReadOnly days As String() = {"SUN", "MON", "TUE", "WED", "THU", "FRI", "SAT"}
 
     Public Sub New()
         site.Query("TRUNCATE crm_businesshours RESTART IDENTITY CASCADE")
@@ -112,7 +111,7 @@ Public Class BusinessHoursPageTests
         Assert.Matches(">town</textarea>", site.Html)
         Assert.True(site.Has("rdblType"" value=""SLD", "checked"))
         Assert.False(site.Has("chkActive", "checked"))
-        Assert.Equal({False, True, False, True, False, False, False}, days.Select(Function(d, i) site.Has("rptDays$ctl0" & (i + 1) & "$chkCheckDay", "checked")))
+        Assert.Equal({False, True, False, True, False, False, False}, Enumerable.Range(1, 7).Select(Function(row) site.Has("rptDays$ctl0" & row & "$chkCheckDay", "checked")))
         Assert.Equal("10:30 AM 06:30 PM", String.Join(" ", site.Selected("rptDays$ctl04$ddlFromTime"), site.Selected("rptDays$ctl04$ddlFromAM"), site.Selected("rptDays$ctl04$ddlToTime"), site.Selected("rptDays$ctl04$ddlToAM")))
 
         site.PostBack("", "btnSave", " Save ", "txtName", "Shop", "rptDays$ctl02$chkCheckDay", "on", "rptDays$ctl02$ddlToTime", "04:00", "rptDays$ctl06$chkCheckDay", "on")
