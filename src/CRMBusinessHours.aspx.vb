@@ -262,6 +262,7 @@ Public Class CRM_CRMBusinessHours
         Catch ex As Exception
             Dim generalFunction As New GenFunction
             generalFunction.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','Error on Saving');", True)
         End Try
     End Sub
     Private Sub ClearAll()
@@ -361,13 +362,13 @@ Public Class CRM_CRMBusinessHours
         ddlFromTime.DataValueField = "Time"
         ddlFromTime.DataTextField = "Time"
         ddlFromTime.DataBind()
-        ddlFromTime.SelectedItem.Text = "08:00"
+        ddlFromTime.SelectedValue = "08:00"
 
         ddlToTime.DataSource = dtTime
         ddlToTime.DataValueField = "Time"
         ddlToTime.DataTextField = "Time"
         ddlToTime.DataBind()
-        ddlToTime.SelectedItem.Text = "05:00"
+        ddlToTime.SelectedValue = "05:00"
 
     End Sub
 
@@ -381,7 +382,7 @@ Public Class CRM_CRMBusinessHours
                 ddlFromTime = e.Item.FindControl("ddlFromTime")
                 ddlToTime = e.Item.FindControl("ddlToTime")
                 ddlToAM = e.Item.FindControl("ddlToAM")
-                ddlToAM.SelectedItem.Text = "PM"
+                ddlToAM.SelectedValue = "PM"
                 FillTimeDdl()
 
                 ' The "ALL" type disables every day input; rdblType_SelectedIndexChanged applies
@@ -415,7 +416,7 @@ Public Class CRM_CRMBusinessHours
                     resultdays = _crmBll.GetBusinessHoursBySlNo(Val(hdnSlno.Value))
                     Dim DayCount As Integer = 0
 
-                    For Each di As RepeaterItem In rptDays.Items
+                    For Each di As RepeaterItem In {e.Item}
 
                         If Not IsNothing(resultdays) And resultdays.Rows.Count > 0 Then
                             Dim strtTime() As String
@@ -428,12 +429,12 @@ Public Class CRM_CRMBusinessHours
 
                                     stSttrr = FormatDate(resultdays.Rows(DayCount)("BDD_STARTINGHOUR"))
                                     strtTime = stSttrr.Split(" ")
-                                    CType(di.FindControl("ddlFromTime"), DropDownList).SelectedItem.Text = strtTime(0)
-                                    CType(di.FindControl("ddlFromAM"), DropDownList).SelectedItem.Text = strtTime(1)
+                                    CType(di.FindControl("ddlFromTime"), DropDownList).SelectedValue = strtTime(0)
+                                    CType(di.FindControl("ddlFromAM"), DropDownList).SelectedValue = strtTime(1)
                                     endTimeStr = FormatDate(resultdays.Rows(DayCount)("BDD_ENDINGHOUR"))
                                     endTime = endTimeStr.Split(" ")
-                                    CType(di.FindControl("ddlToTime"), DropDownList).SelectedItem.Text = endTime(0)
-                                    CType(di.FindControl("ddlToAM"), DropDownList).SelectedItem.Text = endTime(1)
+                                    CType(di.FindControl("ddlToTime"), DropDownList).SelectedValue = endTime(0)
+                                    CType(di.FindControl("ddlToAM"), DropDownList).SelectedValue = endTime(1)
                                     CType(di.FindControl("chkCheckDay"), CheckBox).Checked = True
                                 End If
                             Next
@@ -451,7 +452,8 @@ Public Class CRM_CRMBusinessHours
     ''' Turns a stored "date time" string into the "hh:mm AM/PM" text the dropdowns use. The input
     ''' must have a space before the time part, or tt1(1) is out of range. Hours above 12 drop by 12
     ''' and get a leading zero: "01/01/1900 14:30" gives "02:30 PM". Hour 12 stays "12" with PM.
-    ''' Lower hours keep their text with AM. Seconds, if present, are ignored.
+    ''' Hour 0 gives "12" with AM, and the other lower hours keep their text with AM. Seconds, if
+    ''' present, are ignored.
     ''' </summary>
     Function FormatDate(ByVal s As String) As String
         Dim hh As String
@@ -472,7 +474,7 @@ Public Class CRM_CRMBusinessHours
             hh = tArr(0)
             AmPm = "PM"
         Else
-            hh = tArr(0)
+            hh = If(CInt(tArr(0)) = 0, "12", tArr(0))
             AmPm = "AM"
         End If
         mm = tArr(1)

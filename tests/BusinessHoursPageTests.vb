@@ -85,13 +85,13 @@ Public Class BusinessHoursPageTests
         Assert.Equal(0, site.Query("SELECT * FROM crm_businesshours").Rows.Count)
 
         site.PostBack("", "btnSave", " Save ", "txtName", "Weekdays", "chkActive", "on",
-                      "rptDays$ctl02$chkCheckDay", "on", "rptDays$ctl02$ddlToTime", "05:30", "rptDays$ctl04$chkCheckDay", "on")
+                      "rptDays$ctl02$chkCheckDay", "on", "rptDays$ctl02$ddlToTime", "05:30", "rptDays$ctl04$chkCheckDay", "on", "rptDays$ctl04$ddlToTime", "11:30", "rptDays$ctl04$ddlToAM", "AM")
         Assert.Contains("ShowError('Info','Data Saved Successfully');", site.Html)
         Assert.Contains("$('#ctl00_ContentPlaceHolder1_AddDiv').hide();", site.Html)
         Assert.Contains("WEEKDAYS", site.ListLines())
         Dim header As DataRow = site.Query("SELECT bhc_name, bhc_type, bhc_active, bhc_usercode FROM crm_businesshours").Rows.Cast(Of DataRow).Single()
         Assert.Equal({"Weekdays", "SLD", "Y", "TESTER"}, header.ItemArray)
-        Assert.Equal({"1 MON 08:00-17:30 9h30", "1 WED 08:00-17:00 9h0"}, StoredDays())
+        Assert.Equal({"1 MON 08:00-17:30 9h30", "1 WED 08:00-11:30 3h30"}, StoredDays())
 
         site.PostBack("btnadd")
         site.PostBack("", "btnSave", " Save ", "txtName", New String("x"c, 51))

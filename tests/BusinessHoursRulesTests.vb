@@ -14,6 +14,7 @@ Public Class BusinessHoursRulesTests
         Assert.Equal("02:30 PM", page.FormatDate("15/12/2026 14:30"))
         Assert.Equal("12:00 PM", page.FormatDate("15/12/2026 12:00"))
         Assert.Equal("09:15 AM", page.FormatDate("15/12/2026 09:15"))
+        Assert.Equal("12:30 AM", page.FormatDate("15/12/2026 00:30"))
     End Sub
 
     <Fact>

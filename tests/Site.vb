@@ -46,11 +46,12 @@ Public Class Site
     End Function
 
     ''' <summary>
-    ''' The text of the option that a drop-down list of the page shows as selected.
+    ''' The text of the option that a drop-down list of the page shows as selected. Each option's
+    ''' text is its value, so an option whose text was changed counts as none.
     ''' </summary>
     Public Function Selected(ByVal name As String) As String
         Dim list As String = Regex.Match(Html, "<select name=""" & Regex.Escape(Field & name) & """.*?</select>", RegexOptions.Singleline).Value
-        Return Regex.Match(list, "<option selected=""selected"" value=""[^""]*"">([^<]*)<").Groups(1).Value
+        Return Regex.Match(list, "<option selected=""selected"" value=""([^""]*)"">\1<").Groups(1).Value
     End Function
 
     ''' <summary>
