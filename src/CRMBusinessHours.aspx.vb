@@ -248,7 +248,7 @@ Public Class CRM_CRMBusinessHours
             End With
             result = ""
 
-            result = businessHoursBll.SaveBusinesHours(_BundleDto)
+            result = businessHoursBll.SaveBusinessHours(_BundleDto)
 
             If result Then
                 _genFun.RunScript(Me, "ShowError('Info','Data Saved Successfully');", False)

@@ -24,7 +24,7 @@ Public Class BusinessHoursRulesTests
         Dim calendar As New CrmBusinessHoursDto With {.BH_SLNO = 0, .BHC_NAME = "Shop", .BHC_TYPE = "SLD", .BHC_ACTIVE = "Y", .UserCode = "A",
             .ListDetailDTO = New List(Of CrmBusinessHoursDetailDto) From {
                 New CrmBusinessHoursDetailDto With {.BDC_DAY = "TUE", .BDD_STARTINGHOUR = "01/02/2026 08:00", .BDD_ENDINGHOUR = "01/02/2026 13:00", .BDN_DURATIONHRS = 5}}}
-        Assert.True(bll.SaveBusinesHours(calendar))
+        Assert.True(bll.SaveBusinessHours(calendar))
         Dim stored As DataTable = bll.GetBusinessHoursBySlNo(1)
         Assert.Equal({"Shop", "TUE", "01/02/2026 08:00", "01/02/2026 13:00"}, {stored.Rows(0)("BHC_NAME"), stored.Rows(0)("BDC_DAY"), stored.Rows(0)("BDD_STARTINGHOUR"), stored.Rows(0)("BDD_ENDINGHOUR")})
 
@@ -32,7 +32,7 @@ Public Class BusinessHoursRulesTests
         calendar.BHC_TYPE = "ALL"
         calendar.BHC_ACTIVE = "N"
         calendar.ListDetailDTO = Nothing
-        Assert.True(bll.SaveBusinesHours(calendar))
+        Assert.True(bll.SaveBusinessHours(calendar))
         stored = bll.GetBusinessHoursBySlNo(1)
         Assert.Equal(1, stored.Rows.Count)
         Assert.Equal({"Shop", "ALL", "N", ""}, {stored.Rows(0)("BHC_NAME"), stored.Rows(0)("BHC_TYPE"), stored.Rows(0)("BHC_ACTIVE"), stored.Rows(0)("BDC_DAY")})

@@ -50,7 +50,7 @@ Namespace Cylaza.Mediware.CAS.Domain
         ''' Inserts the calendar when BH_SLNO is 0, else updates it and replaces its days, in one
         ''' transaction. Returns False, with the error logged, when the save fails.
         ''' </summary>
-        Public Function SaveBusinesHours(ByVal dto As CrmBusinessHoursDto) As Boolean
+        Public Function SaveBusinessHours(ByVal dto As CrmBusinessHoursDto) As Boolean
             Using connection As New NpgsqlConnection(ConnectionString)
                 connection.Open()
                 Using transaction As NpgsqlTransaction = connection.BeginTransaction()
@@ -93,7 +93,7 @@ Namespace Cylaza.Mediware.CAS.Domain
                     Catch ex As Exception
                         transaction.Rollback()
                         Dim generalFunction As New GenFunction
-                        generalFunction.AddToLogFile("Method : SaveBusinesHours , Exception: " & ex.Message, ex, "", dto.UserCode)
+                        generalFunction.AddToLogFile("Method : SaveBusinessHours , Exception: " & ex.Message, ex, "", dto.UserCode)
                         Return False
                     End Try
                 End Using
