@@ -176,11 +176,10 @@ Public Class CRM_CRMBusinessHours
         End Try
     End Sub
     Protected Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
-        Dim result As String
+        Dim result As Boolean
 
         Try
-            Dim _BundleDto As New CrmBusinessHoursDto
-            Dim businessHoursBll As New CrmBLL
+            Dim businessHoursDto As New CrmBusinessHoursDto
             ' Stops before the DTO is built and keeps the add dialog open.
             If txtName.Value = "" Then
                 _genFun.RunScript(Me, "ShowError('Warning','Please enter Name');", False)
@@ -188,7 +187,7 @@ Public Class CRM_CRMBusinessHours
                 txtName.Focus()
                 Exit Sub
             End If
-            With _BundleDto
+            With businessHoursDto
                 .BHC_NAME = txtName.Value.Trim
                 .BHC_DESC = txtDesc.Value
                 If chkActive.Checked = True Then
@@ -202,14 +201,14 @@ Public Class CRM_CRMBusinessHours
                 .BH_SLNO = Me.hdnSlno.Value
                 ' Only the "SLD" type builds per-day rows. For "ALL", ListDetailDTO is left unset.
                 If .BHC_TYPE = "SLD" Then
-                    Dim costPDet As New List(Of CrmBusinessHoursDetailDto)
+                    Dim dayDetails As New List(Of CrmBusinessHoursDetailDto)
                     For i As Integer = 0 To rptDays.Items.Count - 1
 
                         ' Only ticked days become detail rows, so an SLD calendar with no ticked
                         ' days saves an empty list.
                         If CType(rptDays.Items(i).FindControl("chkCheckDay"), CheckBox).Checked = True Then
                             With rptDays
-                                Dim _costPDetDto As New CrmBusinessHoursDetailDto
+                                Dim dayDetailDto As New CrmBusinessHoursDetailDto
                                 ' Joins the slot with its AM/PM part, for example "08:00 AM".
                                 ' Convert.ToDateTime adds today's date, so start and end share a
                                 ' date and can be subtracted.
@@ -232,23 +231,21 @@ Public Class CRM_CRMBusinessHours
 
                                 ' The day code comes from the row's hidden field, the same field
                                 ' the load path matches BDC_DAY against.
-                                _costPDetDto.BDC_DAY = CType(.Items(i).FindControl("hdnDays"), HtmlInputHidden).Value
-                                _costPDetDto.BDD_STARTINGHOUR = FromDatetime
-                                _costPDetDto.BDD_ENDINGHOUR = ToDatetime
-                                _costPDetDto.BDN_DURATIONHRS = hours
-                                _costPDetDto.BDN_DURATIONMINS = minutes
+                                dayDetailDto.BDC_DAY = CType(.Items(i).FindControl("hdnDays"), HtmlInputHidden).Value
+                                dayDetailDto.BDD_STARTINGHOUR = FromDatetime
+                                dayDetailDto.BDD_ENDINGHOUR = ToDatetime
+                                dayDetailDto.BDN_DURATIONHRS = hours
+                                dayDetailDto.BDN_DURATIONMINS = minutes
 
-                                costPDet.Add(_costPDetDto)
+                                dayDetails.Add(dayDetailDto)
                             End With
                         End If
                     Next
 
-                    .ListDetailDTO = costPDet
+                    .ListDetailDTO = dayDetails
                 End If
             End With
-            result = ""
-
-            result = businessHoursBll.SaveBusinessHours(_BundleDto)
+            result = _crmBll.SaveBusinessHours(businessHoursDto)
 
             If result Then
                 _genFun.RunScript(Me, "ShowError('Info','Data Saved Successfully');", False)
