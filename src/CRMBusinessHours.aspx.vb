@@ -413,30 +413,27 @@ Public Class CRM_CRMBusinessHours
                     resultdays = _crmBll.GetBusinessHoursBySlNo(Val(hdnSlno.Value))
                     Dim DayCount As Integer = 0
 
-                    For Each di As RepeaterItem In {e.Item}
+                    If Not IsNothing(resultdays) And resultdays.Rows.Count > 0 Then
+                        Dim startTime() As String
+                        Dim startTimeStr As String
+                        Dim endTime() As String
+                        Dim endTimeStr As String
+                        For DayCount = 0 To resultdays.Rows.Count - 1
 
-                        If Not IsNothing(resultdays) And resultdays.Rows.Count > 0 Then
-                            Dim strtTime() As String
-                            Dim stSttrr As String
-                            Dim endTime() As String
-                            Dim endTimeStr As String
-                            For DayCount = 0 To resultdays.Rows.Count - 1
+                            If resultdays.Rows(DayCount)("BDC_DAY") = CType(e.Item.FindControl("hdnDays"), HtmlInputHidden).Value Then
 
-                                If resultdays.Rows(DayCount)("BDC_DAY") = CType(di.FindControl("hdnDays"), HtmlInputHidden).Value Then
-
-                                    stSttrr = FormatDate(resultdays.Rows(DayCount)("BDD_STARTINGHOUR"))
-                                    strtTime = stSttrr.Split(" ")
-                                    CType(di.FindControl("ddlFromTime"), DropDownList).SelectedValue = strtTime(0)
-                                    CType(di.FindControl("ddlFromAM"), DropDownList).SelectedValue = strtTime(1)
-                                    endTimeStr = FormatDate(resultdays.Rows(DayCount)("BDD_ENDINGHOUR"))
-                                    endTime = endTimeStr.Split(" ")
-                                    CType(di.FindControl("ddlToTime"), DropDownList).SelectedValue = endTime(0)
-                                    CType(di.FindControl("ddlToAM"), DropDownList).SelectedValue = endTime(1)
-                                    CType(di.FindControl("chkCheckDay"), CheckBox).Checked = True
-                                End If
-                            Next
-                        End If
-                    Next
+                                startTimeStr = FormatDate(resultdays.Rows(DayCount)("BDD_STARTINGHOUR"))
+                                startTime = startTimeStr.Split(" ")
+                                CType(e.Item.FindControl("ddlFromTime"), DropDownList).SelectedValue = startTime(0)
+                                CType(e.Item.FindControl("ddlFromAM"), DropDownList).SelectedValue = startTime(1)
+                                endTimeStr = FormatDate(resultdays.Rows(DayCount)("BDD_ENDINGHOUR"))
+                                endTime = endTimeStr.Split(" ")
+                                CType(e.Item.FindControl("ddlToTime"), DropDownList).SelectedValue = endTime(0)
+                                CType(e.Item.FindControl("ddlToAM"), DropDownList).SelectedValue = endTime(1)
+                                CType(e.Item.FindControl("chkCheckDay"), CheckBox).Checked = True
+                            End If
+                        Next
+                    End If
                 End If
 
             Catch ex As Exception
