@@ -444,18 +444,17 @@ Public Class CRM_CRMBusinessHours
     End Sub
     ''' <summary>
     ''' Turns a stored "date time" string into the "hh:mm AM/PM" text the dropdowns use. The input
-    ''' must have a space before the time part, or tt1(1) is out of range. Hours above 12 drop by 12
-    ''' and get a leading zero: "01/01/1900 14:30" gives "02:30 PM". Hour 12 stays "12" with PM.
-    ''' Hour 0 gives "12" with AM, and the other lower hours keep their text with AM. Seconds, if
-    ''' present, are ignored.
+    ''' must have a space before the time part, or dateTimeParts(1) is out of range. Hours above 12
+    ''' drop by 12 and get a leading zero: "01/01/1900 14:30" gives "02:30 PM". Hour 12 stays "12"
+    ''' with PM. Hour 0 gives "12" with AM, and the other lower hours keep their text with AM.
+    ''' Seconds, if present, are ignored.
     ''' </summary>
     Function FormatDate(ByVal s As String) As String
         Dim hh As String
         Dim mm As String
         Dim TmStr As String
-        Dim tt1() As String = s.Split(" ")
-        Dim tArr() As String = tt1(1).Split(":")
-        TmStr = ""
+        Dim dateTimeParts() As String = s.Split(" ")
+        Dim tArr() As String = dateTimeParts(1).Split(":")
         Dim AmPm As String = ""
 
         If CInt(tArr(0)) > 12 Then
