@@ -37,7 +37,7 @@ Public Class CRM_CRMBusinessHours
     Protected WithEvents UpdatePanel2 As UpdatePanel
 
     Dim _genFun As New GenFunction
-    Dim _crmBll As New Cylaza.Mediware.CAS.Domain.CrmBLL
+    Dim _crmBll As New CrmBLL
 
     Dim ddlFromTime As New DropDownList
     Dim ddlToTime As New DropDownList
@@ -47,10 +47,9 @@ Public Class CRM_CRMBusinessHours
     ''' Setup runs only on the first request; postbacks keep control state from view state.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim generalFunction As New GenFunction
         If Not Page.IsPostBack Then
             ' The CRM session is checked before any data is loaded.
-            generalFunction.CheckCRMSession()
+            _genFun.CheckCRMSession()
             ClearAll()
             Initialization()
             FillRepeater()
@@ -167,12 +166,11 @@ Public Class CRM_CRMBusinessHours
                 CRMIssueDtls.InnerHtml = strQuery.ToString()
             Else
                 CRMIssueDtls.InnerHtml = "No Data Found"
-                _genFun.RunScript((Me), "ShowError('Warning','No Data Found')", True)
+                _genFun.RunScript(Me, "ShowError('Warning','No Data Found')", True)
             End If
 
         Catch ex As Exception
-            Dim generalFunction As New GenFunction
-            generalFunction.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
     Protected Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
@@ -183,7 +181,7 @@ Public Class CRM_CRMBusinessHours
             ' Stops before the DTO is built and keeps the add dialog open.
             If txtName.Value = "" Then
                 _genFun.RunScript(Me, "ShowError('Warning','Please enter Name');", False)
-                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').show();", True)
+                _genFun.RunScript(Me, "$('#ContentPlaceHolder1_AddDiv').show();", True)
                 txtName.Focus()
                 Exit Sub
             End If
@@ -251,14 +249,13 @@ Public Class CRM_CRMBusinessHours
                 _genFun.RunScript(Me, "ShowError('Info','Data Saved Successfully');", False)
                 ' Resets the form and rebuilds the list so the saved calendar shows at once.
                 ClearAll()
-                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').hide();", True)
+                _genFun.RunScript(Me, "$('#ContentPlaceHolder1_AddDiv').hide();", True)
                 FillRepeater()
             Else
                 _genFun.RunScript(Me, "ShowError('Error','Error on Saving');", True)
             End If
         Catch ex As Exception
-            Dim generalFunction As New GenFunction
-            generalFunction.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFun.RunScript(Me, "ShowError('Error','Error on Saving');", True)
         End Try
     End Sub
@@ -273,14 +270,12 @@ Public Class CRM_CRMBusinessHours
 
     Protected Sub btnEditDisp_ServerClick(sender As Object, e As EventArgs) Handles btnEditDisp.ServerClick
         Dim result As DataTable = New DataTable
-        Dim resultdays As DataTable = New DataTable
-        Dim count As Integer = 0
         Try
             ' Val turns a non-numeric hdnSlno into 0.
             result = _crmBll.GetBusinessHoursBySlNo(Val(hdnSlno.Value))
             If result.Rows.Count > 0 Then
-                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').show();", True)
-                _genFun.RunScript((Me), "$('#ContentPlaceHolder1_divBackground').show();", True)
+                _genFun.RunScript(Me, "$('#ContentPlaceHolder1_AddDiv').show();", True)
+                _genFun.RunScript(Me, "$('#ContentPlaceHolder1_divBackground').show();", True)
 
                 txtDesc.Value = result.Rows(0)("BHC_DESC").ToString
                 txtName.Value = result.Rows(0)("BHC_NAME").ToString
@@ -303,8 +298,7 @@ Public Class CRM_CRMBusinessHours
             End If
 
         Catch ex As Exception
-            Dim generalFunction As New GenFunction
-            generalFunction.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
 
     End Sub
@@ -437,8 +431,7 @@ Public Class CRM_CRMBusinessHours
                 End If
 
             Catch ex As Exception
-                Dim generalFunction As New GenFunction
-                generalFunction.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+                _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod().Name() & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             End Try
         End If
     End Sub
@@ -477,8 +470,8 @@ Public Class CRM_CRMBusinessHours
     End Function
 
     Protected Sub btnadd_ServerClick(sender As Object, e As EventArgs) Handles btnadd.ServerClick
-        _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').show();", True)
-        _genFun.RunScript((Me), "$('#ContentPlaceHolder1_divBackground').show();", True)
+        _genFun.RunScript(Me, "$('#ContentPlaceHolder1_AddDiv').show();", True)
+        _genFun.RunScript(Me, "$('#ContentPlaceHolder1_divBackground').show();", True)
         ClearAll()
         ' ClearAll runs first so hdnSlno is 0 and the rebound days show no stored times.
         CreateDataTable()
@@ -512,7 +505,7 @@ Public Class CRM_CRMBusinessHours
         End If
 
         ' The dialog is shown again because this postback would otherwise leave it hidden.
-        _genFun.RunScript((Me), "$('#ContentPlaceHolder1_AddDiv').show();", True)
-        _genFun.RunScript((Me), "$('#ContentPlaceHolder1_divBackground').show();", True)
+        _genFun.RunScript(Me, "$('#ContentPlaceHolder1_AddDiv').show();", True)
+        _genFun.RunScript(Me, "$('#ContentPlaceHolder1_divBackground').show();", True)
     End Sub
 End Class
