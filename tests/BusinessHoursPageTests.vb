@@ -4,8 +4,8 @@ Imports System.Text.RegularExpressions
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The page's jobs, through the page as the site serves it, each on an empty database and signed
-''' in as TESTER.
+''' What a user does on the page, through the page as the site serves it, each on an empty database
+''' and signed in as TESTER.
 ''' </summary>
 Public Class BusinessHoursPageTests
     Private ReadOnly site As New Site

@@ -1,7 +1,7 @@
 Imports Cylaza.Mediware.CAS.Domain
 
 ''' <summary>
-''' The rules the page's jobs rest on: the time text of stored hours, and how calendars are saved
+''' The rules the page rests on: the time text of stored hours, and how calendars are saved
 ''' and read back.
 ''' </summary>
 Public Class BusinessHoursRulesTests
